@@ -33,4 +33,24 @@ Public Module Nav
     Public Function NewNumber() As String
         Return "T" & Guid.NewGuid().ToString("N").Substring(0, 12).ToUpper()
     End Function
+    ''' <summary>
+    ''' The sample invoice of tests/data with another number; with an original number it becomes a
+    ''' MODIFY or STORNO of that invoice.
+    ''' </summary>
+    Public Function Invoice(number As String, Optional original As String = Nothing) As String
+        Dim xml = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "invoice.xml")).Replace("INV-2026-001", number)
+        If original IsNot Nothing Then
+            xml = xml.Replace("<invoice>", "<invoice><invoiceReference><originalInvoiceNumber>" & original & "</originalInvoiceNumber><modifyWithoutMaster>false</modifyWithoutMaster><modificationIndex>1</modificationIndex></invoiceReference>")
+        End If
+        Return xml
+    End Function
+
+    ''' <summary>
+    ''' Writes the text into a new file of the temp folder, or of the folder given, and gives its path.
+    ''' </summary>
+    Public Function TempFile(text As String, Optional folder As String = Nothing) As String
+        Dim file = Path.Combine(If(folder, Path.GetTempPath()), NewNumber() & ".xml")
+        IO.File.WriteAllText(file, text)
+        Return file
+    End Function
 End Module

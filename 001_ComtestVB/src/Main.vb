@@ -64,24 +64,24 @@ Public Class Main
         DataGridView1.Columns.Clear()
         InvoiceButton.Enabled = False
         ' Routing goes by the uppercased button text, so renaming a button's Text changes which
-        ' branch runs. Buttons whose case is empty only clear the panes and the grid.
+        ' branch runs. A text that no case names only clears the panes and the grid.
         Select Case sender.text.toupper
             Case "MANAGEANNULMENT"
-
+                manageAnnulment()
             Case "MANAGEINVOICE"
-
+                manageInvoice()
             Case "QUERYINVOICECHAINDIGEST"
-
+                queryInvoiceChainDigest()
             Case "QUERYINVOICECHECK"
-
+                queryInvoiceCheck()
             Case "QUERYINVOICEDATA"
-
+                queryInvoiceData()
             Case "QUERYINVOICEDIGEST"
                 QueryInvoiceDigest()
             Case "QUERYTRANSACTIONLIST"
                 queryTransactionList()
             Case "QUERYTRANSACTIONSTATUS"
-
+                queryTransactionStatus()
             Case "QUERYTAXPAYER"
                 queryTaxPayer(textBox4.Text)
             Case "TOKENEXCHANGE"
@@ -192,10 +192,112 @@ Public Class Main
 
             Dim errList = CreateObject("OlszComm.ReturnErrorMessage")
             errList = appUtils.ReturnErrorMessageList(invoiceQuery)
-            Dim curErr = errList.Item(0)
+            Dim curErr = errList.Item(1)
             Dim errString = errList.toArray
 
 
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Shows the request, sends it and shows the answer; an error answer goes to the answer pane and
+    ''' its messages to the grid. Returns True when the service answered without error.
+    ''' </summary>
+    Private Function SendRequest(invoiceQuery As Object) As Boolean
+        Dim xmlString As String = invoiceQuery.GenXML()
+        RichTextBox1.Text = XDocument.Parse(xmlString).ToString
+        invoiceQuery.Send(xmlString)
+
+        If Not String.IsNullOrEmpty(invoiceQuery.response) Then
+            RichTextBox2.Text = XDocument.Parse(invoiceQuery.response).ToString
+            Return True
+        End If
+        RichTextBox2.Text = XDocument.Parse(invoiceQuery.errorresponse).ToString
+        DataGridView1.DataSource = appUtils.writeErrorMessages(invoiceQuery)
+        Return False
+    End Function
+
+    Private Sub manageInvoice()
+        Dim invoiceQuery = CreateObject("OlszComm.SzlaManageInvoice")
+        ' comboBox1 lists CREATE, MODIFY and STORNO in the order of their operation codes.
+        If RadioButton1.Checked Then
+            invoiceQuery.AddSzamlaXmlfromFile(XMLFile_textBox.Text, comboBox1.SelectedIndex)
+        Else
+            invoiceQuery.AddSzamlaXmlfromDirectory(XMLFile_textBox.Text, comboBox1.SelectedIndex)
+        End If
+        SendRequest(invoiceQuery)
+    End Sub
+
+    Private Sub manageAnnulment()
+        Dim invoiceQuery = CreateObject("OlszComm.SzlaManageAnnulment")
+        If RadioButton1.Checked Then
+            invoiceQuery.AddSzamlaXmlfromFile(XMLFile_textBox.Text)
+        Else
+            invoiceQuery.AddSzamlaXmlfromDirectory(XMLFile_textBox.Text)
+        End If
+        SendRequest(invoiceQuery)
+    End Sub
+
+    ''' <summary>
+    ''' Sets the invoice number and direction under the query named, and for an inbound invoice the
+    ''' other party's tax number under taxNumberName.
+    ''' </summary>
+    Private Sub SetInvoiceQuery(invoiceQuery As Object, query As String, taxNumberName As String)
+        invoiceQuery.SetPropertyEx(query & ".invoiceNumber", SzamlaszamTextBox.Text, True)
+        invoiceQuery.SetPropertyEx(query & ".invoiceDirection", IIf(DirectionComboBox.SelectedIndex = 1, "INBOUND", "OUTBOUND"), True)
+        If DirectionComboBox.SelectedIndex = 1 Then
+            invoiceQuery.SetPropertyEx(query & "." & taxNumberName, SupAdoszamTextBox.Text, True)
+        End If
+    End Sub
+
+    Private Sub queryInvoiceChainDigest()
+        Dim invoiceQuery = CreateObject("OlszComm.SzlaQueryInvoiceChainDigest")
+        invoiceQuery.SetPropertyEx("page", 1, True)
+        SetInvoiceQuery(invoiceQuery, "invoiceChainQuery", "taxNumber")
+
+        If SendRequest(invoiceQuery) Then
+            qiCurrentPageTextBox.Text = invoiceQuery.GetProperty("currentPage")
+            qiAvailablePageTextBox.Text = invoiceQuery.GetProperty("availablePage")
+        End If
+    End Sub
+
+    Private Sub queryInvoiceCheck()
+        Dim invoiceQuery = CreateObject("OlszComm.SzlaQueryInvoiceCheck")
+        SetInvoiceQuery(invoiceQuery, "invoiceNumberQuery", "supplierTaxNumber")
+
+        If SendRequest(invoiceQuery) Then
+            If invoiceQuery.isFoundInvoice Then
+                MessageBox.Show("A számla megtalálható")
+            Else
+                MessageBox.Show("A számla nem található")
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes the invoice of the answer into szamla.xml in the temp folder, which the Invoice button
+    ''' opens.
+    ''' </summary>
+    Private Sub queryInvoiceData()
+        Dim invoiceQuery = CreateObject("OlszComm.SzlaQueryInvoiceData")
+        SetInvoiceQuery(invoiceQuery, "invoiceNumberQuery", "supplierTaxNumber")
+
+        If SendRequest(invoiceQuery) Then
+            Dim invoiceData = XDocument.Parse(invoiceQuery.response).Descendants().FirstOrDefault(Function(x) x.Name.LocalName = "invoiceData")
+            If invoiceData IsNot Nothing Then
+                File.WriteAllBytes(My.Computer.FileSystem.SpecialDirectories.Temp & "\szamla.xml", Convert.FromBase64String(invoiceData.Value))
+                InvoiceButton.Enabled = True
+            End If
+        End If
+    End Sub
+
+    Private Sub queryTransactionStatus()
+        Dim invoiceQuery = CreateObject("OlszComm.SzlaQueryTransactionStatus")
+        invoiceQuery.SetTransactionID(textBox2.Text)
+        invoiceQuery.SetPropertyEx("returnOriginalRequest", OriginalRequestcheckBox.Checked, True)
+
+        If SendRequest(invoiceQuery) Then
+            DataGridView1.DataSource = invoiceQuery.getProcessingResultArray()
         End If
     End Sub
 
@@ -373,7 +475,7 @@ Public Class Main
     End Sub
 
     Private Sub SettingsButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SettingsButton.Click
-        Dim qstrSettingsFile As String = "OnlinesSzamla.config"
+        Dim qstrSettingsFile As String = "OnlineSzamla.config"
 
         Dim userXMLFile As String = Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly.Location) & "\" & qstrSettingsFile
 

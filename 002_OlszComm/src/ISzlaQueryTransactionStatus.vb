@@ -20,7 +20,7 @@ Public Interface ISzlaQueryTransactionStatus
     ''' Processing results come either as an array of the nested StatusResultType or as delimited
     ''' text.
     ''' </summary>
-    Function getProcessingResultArray() As SzlaQueryTransactionStatus.StatusResultType()
+    Function getProcessingResultArray() As OnlineSzamla.SzlaQueryTransactionStatus.StatusResultType()
     Function getProcessingResultDelimited(Optional header As Boolean = True, Optional delimiter As String = ";") As String
     ReadOnly Property invoiceStatus() As String
 
