@@ -47,5 +47,11 @@ Public Interface IUtils
     Function ReturnDigests() As ComStructure
     Function ReturnErrorMessageList(unirequest As Object) As ComStructure
     Sub About()
+    Sub FileViewer(file As String)
+    Sub ShowViewer()
+    Function XsdXmlSchemaValidate(xmlFile As String, xsdFile As String) As String
+    Function XsdXmlValidate(xmlFile As String, xsdFile As String) As String
+    ReadOnly Property XSDFilePath As String
+    Function FileSHA256(file As String) As String
 
 End Interface

@@ -227,4 +227,30 @@ Public Class Utils
     Public Sub About() Implements IUtils.About
         MessageBox.Show("OlszComm Onlineszámla COM wrapper")
     End Sub
+
+    Public Sub FileViewer(file As String) Implements IUtils.FileViewer
+        OnlineSzamla.UIUtils.FileViewer(file)
+    End Sub
+
+    Public Sub ShowViewer() Implements IUtils.ShowViewer
+        OnlineSzamla.UIUtils.ShowViewer()
+    End Sub
+
+    Public Function XsdXmlSchemaValidate(xmlFile As String, xsdFile As String) As String Implements IUtils.XsdXmlSchemaValidate
+        Return OnlineSzamla.Utils.XsdXmlSchemaValidate(xmlFile, xsdFile)
+    End Function
+
+    Public Function XsdXmlValidate(xmlFile As String, xsdFile As String) As String Implements IUtils.XsdXmlValidate
+        Return OnlineSzamla.Utils.XsdXmlValidate(xmlFile, xsdFile)
+    End Function
+
+    Public ReadOnly Property XSDFilePath As String Implements IUtils.XSDFilePath
+        Get
+            Return OnlineSzamla.Utils.XSDFilePath
+        End Get
+    End Property
+
+    Public Function FileSHA256(file As String) As String Implements IUtils.FileSHA256
+        Return OnlineSzamla.Utils.FileSHA256(file)
+    End Function
 End Class
