@@ -10,12 +10,6 @@ Public Class UtilsTests
         Public Property errorresponse As String
     End Class
 
-    Private Shared Function TempFile(text As String) As String
-        Dim f = Path.GetTempFileName()
-        File.WriteAllText(f, text)
-        Return f
-    End Function
-
     <Fact>
     Public Sub DemoDllTellsItsHistory()
         Assert.True(u.isDemoDLL)
@@ -72,9 +66,9 @@ Public Class UtilsTests
     Public Sub InvoiceFilesAreCheckedAgainstTheSchema()
         Dim valid = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "invoice.xml")
         Dim text = File.ReadAllText(valid)
-        Dim noNumber = TempFile(text.Replace("<invoiceNumber>INV-2026-001</invoiceNumber>", ""))
-        Dim badDate = TempFile(text.Replace("<invoiceIssueDate>2026-12-15<", "<invoiceIssueDate>15.12.2026<"))
-        Dim broken = TempFile(text.Substring(0, 200))
+        Dim noNumber = Nav.TempFile(text.Replace("<invoiceNumber>INV-2026-001</invoiceNumber>", ""))
+        Dim badDate = Nav.TempFile(text.Replace("<invoiceIssueDate>2026-12-15<", "<invoiceIssueDate>15.12.2026<"))
+        Dim broken = Nav.TempFile(text.Substring(0, 200))
         For Each check In {"XsdXmlSchemaValidate", "XsdXmlValidate"}
             Assert.EndsWith("is valid against the schema.", CStr(CallByName(u, check, CallType.Method, valid, u.XSDFilePath)))
             For Each f In {noNumber, badDate, broken}
@@ -87,7 +81,7 @@ Public Class UtilsTests
 
     <Fact>
     Public Sub FileHashIsUpperCaseSha256()
-        Assert.Equal("BA7816BF8F01CFEA414140DE5DAE2223B00361A396177A9CB410FF61F20015AD", u.FileSHA256(TempFile("abc")))
+        Assert.Equal("BA7816BF8F01CFEA414140DE5DAE2223B00361A396177A9CB410FF61F20015AD", u.FileSHA256(Nav.TempFile("abc")))
     End Sub
 
     <Fact>
@@ -132,7 +126,7 @@ Public Class UtilsTests
         Dim id As New OnlineSzamla.InvoiceData
         id.LoadInvoiceDictionary(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "foxpro_dict.xml"))
         Dim xml As String = id.CreateInvoiceXML(ds, OnlineSzamla.ManageInvoiceOperationType.MODIFY)
-        Assert.EndsWith("is valid against the schema.", CStr(u.XsdXmlSchemaValidate(TempFile(xml), u.XSDFilePath)))
+        Assert.EndsWith("is valid against the schema.", CStr(u.XsdXmlSchemaValidate(Nav.TempFile(xml), u.XSDFilePath)))
 
         Dim doc = XDocument.Parse(xml)
         Dim d As XNamespace = "http://schemas.nav.gov.hu/OSA/3.0/data", b As XNamespace = "http://schemas.nav.gov.hu/OSA/3.0/base"

@@ -149,12 +149,12 @@ Public MustInherit Class SzlaRequestBase
     End Function
 
     ''' <summary>A header line of the property names of t when asked, then one line per item.</summary>
-    Protected Shared Function Delimited(items As IEnumerable, t As Type, header As Boolean, delimiter As String) As String
+    Friend Shared Function Delimited(items As IEnumerable, t As Type, header As Boolean, delimiter As String) As String
         Dim ps = t.GetProperties(), sb As New StringBuilder()
-        If header Then sb.AppendLine(String.Join(delimiter, ps.Select(Function(p) p.Name)))
+        If header Then sb.Append(String.Join(delimiter, ps.Select(Function(p) p.Name))).Append(vbCrLf)
         If items IsNot Nothing Then
             For Each o In items
-                sb.AppendLine(String.Join(delimiter, ps.Select(Function(p) Convert.ToString(p.GetValue(o, Nothing), Inv))))
+                sb.Append(String.Join(delimiter, ps.Select(Function(p) Convert.ToString(p.GetValue(o, Nothing), Inv)))).Append(vbCrLf)
             Next
         End If
         Return sb.ToString()

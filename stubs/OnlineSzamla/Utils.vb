@@ -30,7 +30,6 @@ End Class
 Public Class Utils
     Public Shared login, password, taxNumber, signKey, decKey As String
     Friend Shared current As New Settings
-    Private Shared ReadOnly fields As String() = {"funcCode", "errorCode", "message", "validationResultCode", "validationErrorCode", "validationMessage", "validationResult"}
     Private Const flags = BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase
 
     Public Shared ReadOnly Property History As String
@@ -195,12 +194,7 @@ Public Class Utils
     End Function
 
     Public Shared Function writeErrorMessagesDelimited(obj As Object, Optional header As Boolean = True, Optional delimiter As String = ";") As String
-        Dim sb As New StringBuilder
-        If header Then sb.Append(String.Join(delimiter, fields)).Append(vbCrLf)
-        For Each em In writeErrorMessages(obj)
-            sb.Append(String.Join(delimiter, fields.Select(Function(f) CStr(CallByName(em, f, CallType.Get))))).Append(vbCrLf)
-        Next
-        Return sb.ToString
+        Return SzlaRequestBase.Delimited(writeErrorMessages(obj), GetType(ErrorMessages), header, delimiter)
     End Function
 
     ''' <summary>Indented XML; text that is not XML comes back unchanged.</summary>
