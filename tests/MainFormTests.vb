@@ -47,6 +47,17 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub VersionTabShowsTheHistoryAndAnotherTabClearsIt()
+        Dim tabs As TabControl = Find("tabControlMain")
+        tabs.SelectedTab = Find("tabPage_version")
+        Assert.NotEmpty(Find("RichTextBox1").Text)
+        Assert.Equal(CStr(CreateObject("OlszComm.Utils").History), Find("RichTextBox1").Text)
+
+        tabs.SelectedIndex = 0
+        Assert.Equal("", Find("RichTextBox1").Text)
+    End Sub
+
+    <Fact>
     Public Sub InvoicesOfAFolderAreDoneInTheirTransaction()
         Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Nav.NewNumber())).FullName
         Nav.TempFile(Nav.Invoice(Nav.NewNumber()), folder)

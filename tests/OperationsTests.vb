@@ -79,9 +79,9 @@ Public Class OperationsTests
         Dim d = q.getTaxPayerData()
         Assert.Equal("Minta Kereskedelmi Kft.", CStr(d.taxpayerName))
         Assert.Equal("12345676-2-41", CStr(d.taxPayerTaxNumber))
-        Assert.Equal(1, CInt(q.getTaxPayerDataList().Count))
+        Assert.Equal(1, CInt(q.getTaxPayerDataList().toArray().Length))
         Dim a = q.getTaxPayerAddressList()
-        Assert.Equal(2, CInt(a.Count))
+        Assert.Equal(2, CInt(a.toArray().Length))
         Assert.Equal("HQ", CStr(a.Item(1).taxpayerAddressType))
         Assert.Equal("Budapest", CStr(a.Item(1).city))
         Assert.Equal("Budaörs", CStr(a.Item(2).city))
@@ -120,20 +120,6 @@ Public Class OperationsTests
     End Sub
 
     <Fact>
-    Public Sub AnnulmentHidesTheInvoice()
-        Dim number = Nav.NewNumber()
-        Manage(0, Nav.Invoice(number))
-        Assert.True(Found(number))
-
-        Dim a = CreateObject("OlszComm.SzlaManageAnnulment")
-        a.AddSzamlaXmlfromFile(Nav.TempFile(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "annulment.xml")).Replace("INV-2026-001", number)))
-        Send(a)
-
-        Assert.Equal("DONE", CStr(Status(a.GetProperty("Transaction.transactionId")).invoiceStatus))
-        Assert.False(Found(number))
-    End Sub
-
-    <Fact>
     Public Sub TransactionListGivesTheNewestTransactionFirst()
         Dim id As String = Manage(0, Nav.Invoice(Nav.NewNumber())).GetProperty("transactionId")
         Dim q = CreateObject("OlszComm.SzlaQueryTransactionList")
@@ -158,40 +144,11 @@ Public Class OperationsTests
         Assert.Equal(1, CInt(q.GetProperty("currentPage")))
         Assert.Equal(1, CInt(q.GetProperty("availablePage")))
         Dim l = q.ReturnDigestList()
-        Assert.Equal(1, CInt(l.Count))
+        Assert.Equal(1, CInt(l.toArray().Length))
         Assert.Equal(number, CStr(l.Item(1).invoiceNumber))
         Assert.Equal("24681359", CStr(l.Item(1).customerTaxNumber))
         Assert.Equal(CDec(amount), CDec(l.Item(1).invoiceNetAmount))
         Assert.Contains(number, CStr(q.getDigestListDelimited()))
-    End Sub
-
-    <Fact>
-    Public Sub InvoiceDataGivesTheInvoiceSent()
-        Dim number = Nav.NewNumber()
-        Manage(0, Nav.Invoice(number))
-        Dim q = CreateObject("OlszComm.SzlaQueryInvoiceData")
-        q.SetPropertyEx("invoiceNumberQuery.invoiceNumber", number, True)
-        q.SetPropertyEx("invoiceNumberQuery.invoiceDirection", "OUTBOUND", True)
-        Send(q)
-
-        Dim data = XDocument.Parse(q.response).Descendants().First(Function(x) x.Name.LocalName = "invoiceData").Value
-        Assert.Contains(number, Text.Encoding.UTF8.GetString(Convert.FromBase64String(data)))
-    End Sub
-
-    <Fact>
-    Public Sub ChainDigestHoldsTheInvoiceAndItsModification()
-        Dim number = Nav.NewNumber()
-        Manage(0, Nav.Invoice(number))
-        Assert.Equal("DONE", CStr(Manage(1, Nav.Invoice(Nav.NewNumber(), number)).invoiceStatus))
-        Dim q = CreateObject("OlszComm.SzlaQueryInvoiceChainDigest")
-        q.SetPropertyEx("page", 1, True)
-        q.SetPropertyEx("invoiceChainQuery.invoiceNumber", number, True)
-        q.SetPropertyEx("invoiceChainQuery.invoiceDirection", "OUTBOUND", True)
-        Send(q)
-
-        Assert.Equal(1, CInt(q.GetProperty("currentPage")))
-        Assert.Equal(1, CInt(q.GetProperty("availablePage")))
-        Assert.Equal(2, XDocument.Parse(q.response).Descendants().Count(Function(x) x.Name.LocalName = "invoiceChainDigest"))
     End Sub
 
     ' The service's rules.

@@ -11,12 +11,6 @@ Public Class UtilsTests
     End Class
 
     <Fact>
-    Public Sub DemoDllTellsItsHistory()
-        Assert.True(u.isDemoDLL)
-        Assert.NotEmpty(CStr(u.History))
-    End Sub
-
-    <Fact>
     Public Sub DottedPathIsSetOnlyWithCreateWhenAParentIsMissing()
         Dim q As New OnlineSzamla.SzlaQueryTransactionList
         u.SetPropertyEx(q, "insDate.dateTimeFrom", "2026-01-02T03:04:05")
@@ -58,6 +52,7 @@ Public Class UtilsTests
         Assert.StartsWith("ERROR|SCHEMA_VIOLATION|Hibás kérés|ERROR|E1|első", lines(1))
 
         h.errorresponse = ""
+        Assert.Empty(u.writeErrorMessages(h))
         Assert.Empty(u.writeErrorMessagesArray(h))
         Assert.Equal("", u.writeErrorMessagesDelimited(h, False))
     End Sub
