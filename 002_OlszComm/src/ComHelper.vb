@@ -15,12 +15,6 @@ Namespace ComHelper
             Return _items(index - 1)
         End Function
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _items.Count
-            End Get
-        End Property
-
         Public Function toArray() As Object()
             Return _items.ToArray
         End Function

@@ -56,10 +56,6 @@ Public Class Server
         t.Start()
     End Sub
 
-    Public Sub [Stop]()
-        _listener.Stop()
-    End Sub
-
     Private Sub Run()
         While _listener.IsListening
             Try

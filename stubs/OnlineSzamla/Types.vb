@@ -61,7 +61,6 @@ Public Class ProcessingResultType
     Public Property invoiceStatus As InvoiceStatusType
     Public Property technicalValidationMessages As TechnicalValidationResultType()
     Public Property businessValidationMessages As BusinessValidationResultType()
-    Public Property originalRequest As String
 End Class
 
 Public Class ProcessingResultListType
@@ -69,7 +68,6 @@ Public Class ProcessingResultListType
 End Class
 
 Public Class QueryTransactionStatusResponse
-    Public Property result As BasicResultType
     Public Property processingResults As ProcessingResultListType
 End Class
 
@@ -163,7 +161,6 @@ End Class
 Public Class InvoiceNumberQueryType
     Public Property invoiceNumber As String
     Public Property invoiceDirection As InvoiceDirectionType
-    Public Property batchIndex As Integer
     Public Property supplierTaxNumber As String
 End Class
 
