@@ -16,10 +16,10 @@ Public Class UtilsTests
         u.SetPropertyEx(q, "insDate.dateTimeFrom", "2026-01-02T03:04:05")
         Assert.Null(q.insDate)
         Assert.Null(u.GetPropertyEx(q, "insDate.dateTimeFrom"))
-        u.SetPropertyEx(q, "insDate.dateTimeFrom", "2026-01-02T03:04:05", True)
+        Assert.Equal(#2026-01-02 03:04:05#, u.SetPropertyEx(q, "insDate.dateTimeFrom", "2026-01-02T03:04:05", True))
         Assert.Equal(#2026-01-02 03:04:05#, u.GetPropertyEx(q, "insDate.dateTimeFrom"))
         Dim local = New Date(2026, 5, 6, 7, 8, 9, DateTimeKind.Local)
-        u.SetUTCProperty(q, "insDate.dateTimeTo", local)
+        Assert.Equal(local.ToUniversalTime(), u.SetUTCProperty(q, "insDate.dateTimeTo", local))
         Assert.Equal(local.ToUniversalTime(), q.insDate.dateTimeTo)
     End Sub
 

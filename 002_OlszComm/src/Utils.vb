@@ -153,11 +153,11 @@ Public Class Utils
     End Function
 
     Public Function SetPropertyEx(parent As Object, [property] As String, value As Object, Optional create As Boolean = False) As Object Implements IUtils.SetPropertyEx
-        OnlineSzamla.Utils.SetPropertyEx(parent, [property], value, create)
+        Return OnlineSzamla.Utils.SetPropertyEx(parent, [property], value, create)
     End Function
 
     Public Function SetUTCProperty(parent As Object, [property] As String, value As Date, Optional create As Boolean = False) As Object Implements IUtils.SetUTCProperty
-        OnlineSzamla.Utils.SetUTCProperty(parent, [property], value, create)
+        Return OnlineSzamla.Utils.SetUTCProperty(parent, [property], value, create)
     End Function
 
     Public Function GetEnumName(EnumTypeName As String, Value As Object) As String Implements IUtils.GetEnumName
