@@ -54,6 +54,7 @@ Public Class VFPInterface
         Dim fGN = New OnlineSzamla.frmGenXML(tcSorszam, data_path)
         fGN.invoiceDefsPath = System.AppDomain.CurrentDomain.BaseDirectory
         fGN.ShowDialog()
+        fGN.Dispose()
         Return True
     End Function 'SendNavXML
 
@@ -79,14 +80,16 @@ Public Class VFPInterface
         Dim connectstring As New OleDb.OleDbConnection(
      "Provider=VFPOLEDB;Data Source=" & datapath$ & ";")
         ds.Tables.Clear()
+        dtSzamla.Clear()
+        dtTetel.Clear()
+        dtAfa.Clear()
         Dim inv As String = csorszam
         Dim SqlString As String = String.Empty
         SqlString = "select szamla.*, sajat.* , "
             ' Example: '12345678-1-23' gives cstaxpayerid 12345678, cstaxvatcode 1 and
-            ' cstaxcountrycode 23. The customer number takes its single character from position 9
-            ' instead.
+            ' cstaxcountrycode 23, and the customer number gives its cv columns the same way.
             SqlString = SqlString & "left(csadoszam,8) AS cstaxpayerid, substr(csadoszam,10,1) AS cstaxvatcode, right(csadoszam,2) as cstaxcountrycode,"
-            SqlString = SqlString & "left(cadoszam,8) AS cvtaxpayerid, substr(cadoszam,9,1) AS cvtaxvatcode, right(cadoszam,2) as cvtaxcountrycode, "
+            SqlString = SqlString & "left(cadoszam,8) AS cvtaxpayerid, substr(cadoszam,10,1) AS cvtaxvatcode, right(cadoszam,2) as cvtaxcountrycode, "
             SqlString = SqlString & " 'HU' AS countrycode, 'HU' AS cscountrycode, 'DOMESTIC' as customervatstatus, "
             ' The literal keeps the trailing space of the padded field. Only 'Ft ' becomes HUF;
             ' other codes pass through unchanged.
