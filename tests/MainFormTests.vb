@@ -58,6 +58,20 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub SettingsButtonReloadsTheFileReadAtStart()
+        Dim closer As New Timer With {.Interval = 200}
+        AddHandler closer.Tick, Sub() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "Settings")?.Close()
+        closer.Start()
+        Try
+            GetType(Comtest_VB.Main).GetMethod("SettingsButton_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {Nothing, EventArgs.Empty})
+            Assert.Equal("http://127.0.0.1:8731/invoiceService/v3/", OnlineSzamla.Utils.GetSettingsProperty("url"))
+        Finally
+            closer.Dispose()
+            Nav.Init()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub InvoicesOfAFolderAreDoneInTheirTransaction()
         Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Nav.NewNumber())).FullName
         Nav.TempFile(Nav.Invoice(Nav.NewNumber()), folder)
