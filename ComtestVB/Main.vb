@@ -5,7 +5,7 @@ Public Class Main
 
     Dim version As String = "Verzió:3.20"
     Dim creator As String = "VALVATRA"
-    Dim created As String = "2021.02.07"
+    Dim createdDate As String = "2021.02.07"
     Dim simpleQuery As Boolean = True
 
     Private nErrors As Integer = 0
@@ -24,7 +24,7 @@ Public Class Main
     Private Sub Main_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Label3.Text = version
         Label5.Text = creator
-        Label6.Text = created
+        Label6.Text = createdDate
 
         comboBox1.SelectedIndex = 0
         DirectionComboBox.SelectedIndex = 0
@@ -127,14 +127,14 @@ Public Class Main
             If Not digestList Is Nothing Then
                 DataGridView1.DataSource = digestList
                 ' This replaces the formatted response XML with the delimited digest list.
-                RichTextBox2.Text = DirectCast(invoiceQuery, Object).getDigestListDelimited
+                RichTextBox2.Text = invoiceQuery.getDigestListDelimited
 
-                Dim decl = CreateObject("OlszComm.ReturnDigest")
+                Dim digests = CreateObject("OlszComm.ReturnDigest")
 
-                decl = DirectCast(invoiceQuery, Object).ReturnDigestList
+                digests = invoiceQuery.ReturnDigestList
 
-                Dim curDigest = decl.Item(1)
-                Dim digestArray = decl.toArray
+                Dim curDigest = digests.Item(1)
+                Dim digestArray = digests.toArray
             End If
         Else
 
@@ -180,9 +180,9 @@ Public Class Main
             ' empty.
             If invoiceQuery.availablePage > 0 Then
                 DataGridView1.DataSource = invoiceQuery.transaction
-                Dim decl = invoiceQuery.ReturnTransactionList
-                Dim trn = decl.Item(1)
-                Dim trnArray = decl.toArray
+                Dim transactions = invoiceQuery.ReturnTransactionList
+                Dim trn = transactions.Item(1)
+                Dim trnArray = transactions.toArray
             End If
 
         Else
@@ -193,7 +193,7 @@ Public Class Main
             Dim errList = CreateObject("OlszComm.ReturnErrorMessage")
             errList = appUtils.ReturnErrorMessageList(invoiceQuery)
             Dim curErr = errList.Item(1)
-            Dim errString = errList.toArray
+            Dim errArray = errList.toArray
 
 
         End If
@@ -318,19 +318,19 @@ Public Class Main
             RichTextBox2.Text = xmlDoc.ToString
             textBox2.Text = invoiceQuery.TaxPayer.result.message
 
-            Dim dtTaxPaerInvalid As String = appUtils.GetPropertyEx(invoiceQuery, "taxPayerData.taxPayerValidity")
+            Dim taxPayerValidity As String = appUtils.GetPropertyEx(invoiceQuery, "taxPayerData.taxPayerValidity")
 
             If invoiceQuery.isValidTaxpayer Then
 
 
-                Dim msgInvalid As String = "Érvényes adószám"
+                Dim msgValid As String = "Érvényes adószám"
                 ' CDate parses infoDate with the current culture before it is reformatted.
-                msgInvalid = msgInvalid & vbCrLf & "adatváltozás:" & CDate(invoiceQuery.infoDate).ToString("yyyy.MM.dd")
-                MessageBox.Show(msgInvalid)
+                msgValid = msgValid & vbCrLf & "adatváltozás:" & CDate(invoiceQuery.infoDate).ToString("yyyy.MM.dd")
+                MessageBox.Show(msgValid)
                 DataGridView1.DataSource = invoiceQuery.getTaxPayerDatasArray
 
-                Dim curDrecord = invoiceQuery.getTaxPayerdataList
-                Dim curDrecarr = invoiceQuery.getTaxPayerAddressList
+                Dim taxPayerDataList = invoiceQuery.getTaxPayerdataList
+                Dim taxPayerAddressList = invoiceQuery.getTaxPayerAddressList
 
             Else
                 MessageBox.Show("Érvénytelen adószám")
@@ -469,7 +469,7 @@ Public Class Main
 
     End Sub
 
-    Private Sub Chec3rdkButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Check3rdButton.Click
+    Private Sub Check3rdButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Check3rdButton.Click
         RichTextBox1.Text = appUtils.XsdXmlValidate(XMLFile_textBox.Text, appUtils.XSDFilePath)
 
     End Sub
