@@ -1,6 +1,5 @@
 Imports OnlineSzamla
 Imports System.Runtime.InteropServices
-Imports System.Helpers
 Imports OlszComm.ComHelper
 
 ''' <summary>

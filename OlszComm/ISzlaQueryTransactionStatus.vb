@@ -15,7 +15,7 @@ Public Interface ISzlaQueryTransactionStatus
     Function SetPropertyEx(ByVal [property] As String, ByVal value As Object, Optional ByVal create As Boolean = False) As Object
     Function writeErrorMessagesDelimited(Optional ByVal header As Boolean = True, Optional ByVal delimiter As String = ";") As String
 
-    Sub SetTransactionID(transaxtionID As String)
+    Sub SetTransactionID(transactionID As String)
     ''' <summary>
     ''' Processing results come either as an array of the nested StatusResultType or as delimited
     ''' text.

@@ -1,7 +1,6 @@
 Imports System
 Imports OnlineSzamla
 Imports OlszComm.ComHelper
-Imports System.Helpers
 Imports System.Windows.Forms
 
 

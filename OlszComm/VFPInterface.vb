@@ -62,28 +62,27 @@ Public Class VFPInterface
     Function GetNavXML(tcSorszam As String, datapath As String) As String Implements IVFPInterface.GetNavXML
         Dim id = New InvoiceData
         GetVFPInvoice(tcSorszam, datapath)
-        Dim od = ManageInvoiceOperationType.CREATE
+        Dim operation = ManageInvoiceOperationType.CREATE
         ' Header row 0 decides the operation: mkod SS gives STORNO, and a title containing
         ' MÓDOSÍTÓ gives MODIFY. The title test runs last, so it wins when both match.
         If ds.Tables(0).Rows(0)("mkod") = "SS" Then
-            od = ManageInvoiceOperationType.STORNO
+            operation = ManageInvoiceOperationType.STORNO
         End If
         If ds.Tables(0).Rows(0)("cszlatit").ToString.ToUpper.Contains("MÓDOSÍTÓ") Then
-            od = ManageInvoiceOperationType.MODIFY
+            operation = ManageInvoiceOperationType.MODIFY
         End If
         Dim currentDir$ = System.AppDomain.CurrentDomain.BaseDirectory
         id.LoadInvoiceDictionary(currentDir + "foxpro_dict.xml")
-        Return id.CreateInvoiceXML(ds, od)
+        Return id.CreateInvoiceXML(ds, operation)
     End Function
 
     Private Sub GetVFPInvoice(csorszam$, datapath$)
-        Dim connectstring As New OleDb.OleDbConnection(
+        Dim connection As New OleDb.OleDbConnection(
      "Provider=VFPOLEDB;Data Source=" & datapath$ & ";")
         ds.Tables.Clear()
         dtSzamla.Clear()
         dtTetel.Clear()
         dtAfa.Clear()
-        Dim inv As String = csorszam
         Dim SqlString As String = String.Empty
         SqlString = "select szamla.*, sajat.* , "
             ' Example: '12345678-1-23' gives cstaxpayerid 12345678, cstaxvatcode 1 and
@@ -113,8 +112,8 @@ Public Class VFPInterface
             ' OLE DB parameters are positional, so the single ? takes the one value added below,
             ' whatever name it is given.
             SqlString = SqlString & "  where szamla.csorszam = ?"
-        Dim command As New OleDb.OleDbCommand(SqlString, connectstring)
-        command.Parameters.AddWithValue("csorszam", inv.ToString)
+        Dim command As New OleDb.OleDbCommand(SqlString, connection)
+        command.Parameters.AddWithValue("csorszam", csorszam)
         Dim da = New OleDbDataAdapter(command)
 
         da.Fill(dtSzamla)
@@ -134,8 +133,8 @@ Public Class VFPInterface
         SqlString = SqlString & "left join nav_unit on egyseg.nav_ertek = nav_unit.ertek "
         SqlString = SqlString & "  where tetel.csorszam = ?"
 
-        da.SelectCommand = New OleDb.OleDbCommand(SqlString, connectstring)
-        da.SelectCommand.Parameters.AddWithValue("csorszam", inv.ToString)
+        da.SelectCommand = New OleDb.OleDbCommand(SqlString, connection)
+        da.SelectCommand.Parameters.AddWithValue("csorszam", csorszam)
         da.Fill(dtTetel)
 
         'hozzáadás a 6-7-hez
@@ -158,8 +157,8 @@ Public Class VFPInterface
         SqlString = SqlString & "  where tetel.csorszam = ?"
         SqlString = SqlString & " GROUP BY tetel.csorszam, afakulcs.navid, afakulcs. kulcs, afakulcs.megnevezes "
 
-        da.SelectCommand = New OleDb.OleDbCommand(SqlString, connectstring)
-        da.SelectCommand.Parameters.AddWithValue("csorszam", inv.ToString)
+        da.SelectCommand = New OleDb.OleDbCommand(SqlString, connection)
+        da.SelectCommand.Parameters.AddWithValue("csorszam", csorszam)
         da.Fill(dtAfa)
 
         ' The add order fixes the indexes: 0 header, 1 items, 2 VAT summary. GetNavXML reads the
