@@ -491,7 +491,7 @@ Public Class Main
 
     End Sub
 
-    Private Sub DirectionComboBox_SelectionChangeCommitted(ByVal sender As Object, ByVal e As EventArgs) Handles DirectionComboBox.SelectedIndexChanged
+    Private Sub DirectionComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DirectionComboBox.SelectedIndexChanged
         ' This handles SelectedIndexChanged, so it also runs when Main_Load sets index 0. The tax
         ' number box is enabled only for the second entry.
         SupAdoszamTextBox.Enabled = DirectionComboBox.SelectedIndex = 1
